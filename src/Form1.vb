@@ -356,7 +356,7 @@ Public Class fORM1
         End Using
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim payUrl As String = "wxp://PAYMENT_CODE_PLACEHOLDER"
         Dim generator As New QRCodeGenerator()
         Dim qrData As QRCodeData = generator.CreateQrCode(payUrl, QRCodeGenerator.ECCLevel.Q, False, False, QRCodeGenerator.EciMode.Default, -1)
