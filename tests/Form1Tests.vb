@@ -5,7 +5,6 @@
 Public Class Form1Tests
     Implements IDisposable
 
-    Private Shared ReadOnly No As Action(Of Form) = Sub(dialog) dialog.DialogResult = DialogResult.No
     Private ReadOnly folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
     Private ReadOnly images As String = Path.Combine(folder, "图片")
     Private ReadOnly output As String = Directory.CreateDirectory(Path.Combine(folder, "输出")).FullName
@@ -88,7 +87,7 @@ Public Class Form1Tests
         Assert.Equal("测试尺寸", form.cmbOutputFormat.SelectedItem)
 
         ' Non-numeric width, empty name, then an overwrite that is declined.
-        Using New DialogAnswers(Fill("abc", "150", "坏尺寸"), No, Fill("100", "150", ""), No, Fill("200", "300", "测试尺寸"), No, No)
+        Using New DialogAnswers(Fill("abc", "150", "坏尺寸"), DialogAnswers.No, Fill("100", "150", ""), DialogAnswers.No, Fill("200", "300", "测试尺寸"), DialogAnswers.No, DialogAnswers.No)
             form.cmbOutputFormat.SelectedItem = "自定义"
         End Using
         Assert.Null(SavedSize("坏尺寸"))
@@ -98,11 +97,11 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub DragDrop_TakesFoldersOnly()
-        Dim file = Path.Combine(folder, "a.txt")
-        IO.File.WriteAllText(file, "")
+        Dim textFile = Path.Combine(folder, "a.txt")
+        File.WriteAllText(textFile, "")
         form.Show()
         For Each box In {form.txtFolderPath, form.txtFolderPathoutput}
-            Assert.Equal(DragDropEffects.None, Drop(box, file))
+            Assert.Equal(DragDropEffects.None, Drop(box, textFile))
             Assert.Equal(DragDropEffects.Copy, Drop(box, folder))
             Assert.Equal(folder, box.Text)
         Next
@@ -200,6 +199,7 @@ End Class
 Friend Class DialogAnswers
     Implements IDisposable
 
+    Public Shared ReadOnly No As Action(Of Form) = Sub(dialog) dialog.DialogResult = DialogResult.No
     Private ReadOnly answers As Queue(Of Action(Of Form))
     Private ReadOnly answered As New HashSet(Of Form)
     Private ReadOnly poller As Threading.Timer
@@ -215,7 +215,7 @@ Friend Class DialogAnswers
             Try
                 For Each dialog In Application.OpenForms.Cast(Of Form)().ToArray()
                     If TypeOf dialog Is Fast_IMG2PDF.fORM1 OrElse answered.Contains(dialog) OrElse Not dialog.Visible Then Continue For
-                    Dim answer = If(answers.Count > 0, answers.Dequeue(), Sub(d As Form) d.DialogResult = DialogResult.No)
+                    Dim answer = If(answers.Count > 0, answers.Dequeue(), No)
                     answered.Add(dialog)
                     Seen += 1
                     dialog.BeginInvoke(Sub()
