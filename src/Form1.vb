@@ -125,8 +125,19 @@ Public Class fORM1
         Dim outputFormat As String = cmbOutputFormat.SelectedItem.ToString()
 
         ' 在子线程中执行转换任务
+        ' The button stays disabled until the worker ends, so only one conversion runs at a time.
+        btnConvert.Enabled = False
         Task.Run(Sub()
-                     ConvertImagesToPdf(sourceFolderPath, outputFolderPath, includeSubfolders, outputFormat)
+                     Try
+                         ConvertImagesToPdf(sourceFolderPath, outputFolderPath, includeSubfolders, outputFormat)
+                     Catch ex As Exception
+                         Me.Invoke(New Action(Sub()
+                                                  lblStatus1.Text = "转换失败！"
+                                                  MessageBox.Show($"转换失败：{ex.Message}")
+                                              End Sub))
+                     Finally
+                         Me.Invoke(New Action(Sub() btnConvert.Enabled = True))
+                     End Try
                  End Sub)
     End Sub
 
@@ -229,6 +240,7 @@ Public Class fORM1
         customSizeForm.Controls.Add(btnSave)
 
         customSizeForm.ShowDialog()
+        customSizeForm.Dispose()
     End Sub
 
     ''' <summary>

@@ -34,6 +34,9 @@ Public Class Form1Tests
         form.Show()
         form.txtFolderPath.Text = images
         form.txtFolderPathoutput.Text = output
+        form.btnConvert.PerformClick()
+        ' A second click while converting starts no second conversion.
+        Assert.False(form.btnConvert.Enabled)
         Assert.Equal(2, Click(form.btnConvert, 2))
         AssertPages(Path.Combine(output, "图片合并结果.pdf"), 4, 595.3, 841.9)
     End Sub
@@ -61,12 +64,15 @@ Public Class Form1Tests
     Public Sub Convert_WritesNothingOnBadInput()
         MakeImages()
         SaveSize("坏格式", "100")
+        Dim broken = Directory.CreateDirectory(Path.Combine(folder, "坏图")).FullName
+        File.WriteAllText(Path.Combine(broken, "坏.jpg"), "不是图片")
         form.Show()
         Dim cases = {({Path.Combine(folder, "无"), output}, "默认A4"),
                      ({images, Path.Combine(folder, "无")}, "默认A4"),
                      ({Directory.CreateDirectory(Path.Combine(folder, "空")).FullName, output}, "默认A4"),
                      ({images, output}, "无此尺寸"),
-                     ({images, output}, "坏格式")}
+                     ({images, output}, "坏格式"),
+                     ({broken, output}, "默认A4")}
         For Each item In cases
             form.txtFolderPath.Text = item.Item1(0)
             form.txtFolderPathoutput.Text = item.Item1(1)
@@ -148,12 +154,12 @@ Public Class Form1Tests
     End Function
 
     ' Clicks the button and lets the form run until the expected number of dialogs was answered
-    ' with No (30 s at most); returns how many were.
+    ' with No and the button is enabled again (30 s at most); returns how many were.
     Private Shared Function Click(button As Button, dialogs As Integer) As Integer
         Using answers As New DialogAnswers()
             button.PerformClick()
             Dim limit = DateTime.Now.AddSeconds(30)
-            Do While answers.Seen < dialogs AndAlso DateTime.Now < limit
+            Do While (answers.Seen < dialogs OrElse Not button.Enabled) AndAlso DateTime.Now < limit
                 Application.DoEvents()
                 Threading.Thread.Sleep(20)
             Loop
