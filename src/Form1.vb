@@ -6,7 +6,7 @@ Imports QRCoder
 Imports Microsoft.VisualBasic.ApplicationServices
 Imports PdfSharp.Pdf
 Imports PdfSharp.Drawing
-Public Class fORM1
+Public Class Form1
 
     Private Sub TxtFolderPathoutput_DragEnter(sender As Object, e As DragEventArgs)
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then

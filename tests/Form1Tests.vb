@@ -1,6 +1,6 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-' Each test drives fORM1 as the program shows it; DialogAnswers answers the message boxes and
+' Each test drives Form1 as the program shows it; DialogAnswers answers the message boxes and
 ' dialogs that it opens.
 Public Class Form1Tests
     Implements IDisposable
@@ -8,7 +8,7 @@ Public Class Form1Tests
     Private ReadOnly folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
     Private ReadOnly images As String = Path.Combine(folder, "图片")
     Private ReadOnly output As String = Directory.CreateDirectory(Path.Combine(folder, "输出")).FullName
-    Private ReadOnly form As New Fast_IMG2PDF.fORM1()
+    Private ReadOnly form As New Fast_IMG2PDF.Form1()
     ' The exe's config as the program opens it, restored after each test.
     Private Shared ReadOnly configFile As String = ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None).FilePath
     Private ReadOnly configText As String = File.ReadAllText(configFile)
@@ -199,7 +199,7 @@ Public Class Form1Tests
     End Function
 End Class
 
-' Answers each dialog that opens beside fORM1 while it lives, on the dialog's own thread: with the
+' Answers each dialog that opens beside Form1 while it lives, on the dialog's own thread: with the
 ' next of the given answers, or with No once they are used up. A dialog that stays open after its
 ' answer is answered again.
 Friend Class DialogAnswers
@@ -220,7 +220,7 @@ Friend Class DialogAnswers
         SyncLock answered
             Try
                 For Each dialog In Application.OpenForms.Cast(Of Form)().ToArray()
-                    If TypeOf dialog Is Fast_IMG2PDF.fORM1 OrElse answered.Contains(dialog) OrElse Not dialog.Visible Then Continue For
+                    If TypeOf dialog Is Fast_IMG2PDF.Form1 OrElse answered.Contains(dialog) OrElse Not dialog.Visible Then Continue For
                     Dim answer = If(answers.Count > 0, answers.Dequeue(), No)
                     answered.Add(dialog)
                     Seen += 1

@@ -1,6 +1,6 @@
 Namespace My
 
-    'The Visual Basic application framework: the compiler's Main runs My.Application, which opens fORM1.
+    'The Visual Basic application framework: the compiler's Main runs My.Application, which opens Form1.
     Partial Friend Class MyApplication
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
@@ -13,7 +13,7 @@ Namespace My
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = Global.Fast_IMG2PDF.fORM1
+            Me.MainForm = Global.Fast_IMG2PDF.Form1
         End Sub
     End Class
 End Namespace
