@@ -266,10 +266,10 @@ Public Class Form1
 
         ' 创建一个新的 PDF 文档
         Using doc As New PdfDocument()
-            ' The value is points per centimetre (72 / 2.54), not per millimetre. A4 is therefore
+            ' The value is points per centimetre (72 / 2.54). A4 is therefore
             ' 21 × 28.35 ≈ 595.3 by 29.7 × 28.35 ≈ 841.9 points, and stored millimetre sizes are
             ' multiplied by 0.1 first.
-            Dim mmToPoints As Double = 28.346456692913385 ' 1 cm = 28.346456692913385 points
+            Dim cmToPoints As Double = 28.346456692913385 ' 1 cm = 28.346456692913385 points
 
             ' 遍历所有图片文件
             For i As Integer = 0 To imgCount - 1
@@ -287,7 +287,7 @@ Public Class Form1
                     End Using
                 ElseIf outputFormat = "默认A4" Then
                     ' 默认 A4 尺寸
-                    pageSize = New SizeF(CSng(21 * mmToPoints), CSng(29.7 * mmToPoints))
+                    pageSize = New SizeF(CSng(21 * cmToPoints), CSng(29.7 * cmToPoints))
                 Else
                     ' 自定义尺寸
                     Dim config As Configuration = ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None)
@@ -300,8 +300,8 @@ Public Class Form1
                             ' The stored text is "{width}x{height}" in millimetres, written by
                             ' SaveCustomSize. "100x150" becomes 10 cm × 28.35 ≈ 283.5 by 425.2
                             ' points. Both the parse and the save use the current culture.
-                            Dim pageWidth As Single = CSng(Double.Parse(dimensions(0)) * 0.1 * mmToPoints) ' 转换为 PDF 点单位
-                            Dim pageHeight As Single = CSng(Double.Parse(dimensions(1)) * 0.1 * mmToPoints) ' 转换为 PDF 点单位
+                            Dim pageWidth As Single = CSng(Double.Parse(dimensions(0)) * 0.1 * cmToPoints) ' 转换为 PDF 点单位
+                            Dim pageHeight As Single = CSng(Double.Parse(dimensions(1)) * 0.1 * cmToPoints) ' 转换为 PDF 点单位
                             pageSize = New SizeF(pageWidth, pageHeight)
                         Else
                             MessageBox.Show("配置文件中存储的自定义尺寸格式无效。")
