@@ -358,8 +358,8 @@ Public Class Form1
     Private Sub AddImageToPdf(document As PdfDocument, imageFile As String, pageSize As SizeF)
         Using img As XImage = XImage.FromFile(imageFile)
             Dim page As PdfPage = document.AddPage()
-            page.Width = CDbl(pageSize.Width)
-            page.Height = CDbl(pageSize.Height)
+            page.Width = pageSize.Width
+            page.Height = pageSize.Height
             Using gfx As XGraphics = XGraphics.FromPdfPage(page)
                 ' The image is stretched to the full page. On A4 or custom sizes its aspect ratio
                 ' is not kept.
@@ -371,7 +371,7 @@ Public Class Form1
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim payUrl As String = "wxp://PAYMENT_CODE_PLACEHOLDER"
         Dim generator As New QRCodeGenerator()
-        Dim qrData As QRCodeData = generator.CreateQrCode(payUrl, QRCodeGenerator.ECCLevel.Q, False, False, QRCodeGenerator.EciMode.Default, -1)
+        Dim qrData As QRCodeData = generator.CreateQrCode(payUrl, QRCodeGenerator.ECCLevel.Q)
         Dim qr As New QRCode(qrData)
         Dim qrImage As Bitmap = qr.GetGraphic(8)
 
